@@ -137,7 +137,7 @@ Class cmnFnc
     ''' because a comment above that line belongs to it. Row 0 is never examined. When nothing is
     ''' found, outGetLine stays at lngRowCnt - 1.
     ''' </summary>
-    Public Function GetBfrComLine1(lngRowCnt As Integer, ByRef outGetLine As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, FileData) As Boolean
+    Public Function GetBfrComLine1(lngRowCnt As Integer, ByRef outGetLine As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, FileData As Object) As Boolean
         Dim wlngRowCnt As Long = 0
         Dim wStrItem As String = ""
         Dim wintStrLen As Integer = 0
@@ -221,7 +221,7 @@ Class cmnFnc
     ''' Looks only at the run of code-free lines directly above lngRowCnt and stops at the first
     ''' line with code. Unlike GetBfrComLine1, row 0 is examined.
     ''' </summary>
-    Public Function GetBfrComLine2(lngRowCnt As Integer, ByRef outGetLine As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, FileData) As Boolean
+    Public Function GetBfrComLine2(lngRowCnt As Integer, ByRef outGetLine As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, FileData As Object) As Boolean
         Dim wlngRowCnt As Long = 0
         Dim wStrItem As String = ""
         Dim wintStrLen As Integer = 0
@@ -296,7 +296,7 @@ Class cmnFnc
     End Function
 
     'GetComLine1,GetcomLine2でコメントの取りすぎを回避するため
-    Public Function GetComLine1(inRowCnt As Integer, ByRef outRowCnt As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, ByRef outrunningcnt As Integer, FileData) As Boolean
+    Public Function GetComLine1(inRowCnt As Integer, ByRef outRowCnt As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, ByRef outrunningcnt As Integer, FileData As Object) As Boolean
         Dim wsRowData As String = ""
         Dim wbBreakLine As Boolean = False
         Dim wnCount As Integer
@@ -382,7 +382,7 @@ Class cmnFnc
     ''' Same as GetComLine1, except that in modes 1 and 2 a plain "'" is also accepted after the
     ''' configured markers.
     ''' </summary>
-    Public Function GetComLine2(inRowCnt As Integer, ByRef outRowCnt As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, ByRef outrunningcnt As Integer, FileData) As Boolean
+    Public Function GetComLine2(inRowCnt As Integer, ByRef outRowCnt As Integer, ByRef outGetCom As String, ByRef outGetComFlg As Integer, ByRef outrunningcnt As Integer, FileData As Object) As Boolean
         Dim wsRowData As String = ""
         Dim wbBreakLine As Boolean = False
         Dim wnCount As Integer

@@ -3,8 +3,6 @@ Imports System.IO
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Const DEF_FILEPATH As String = "-- ソースファイルのパスを指定してください。"
-
 #Region "関数"
 #Region "Access用"
     Private Sub subObjAccess()

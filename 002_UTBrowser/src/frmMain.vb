@@ -23,18 +23,14 @@ Partial Public Class frmMain
 
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Friend WithEvents dgTestlist As System.Windows.Forms.DataGridView
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
-    Friend WithEvents lstArea As System.Windows.Forms.ListView
     Friend WithEvents chkArea As System.Windows.Forms.ColumnHeader
     Friend WithEvents fromArea As System.Windows.Forms.ColumnHeader
     Friend WithEvents endArea As System.Windows.Forms.ColumnHeader
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents btnErrSelect1 As System.Windows.Forms.Button
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents btnCmt As System.Windows.Forms.Button
-    Friend WithEvents dsArea As System.Data.DataSet
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents DataTable2 As System.Data.DataTable
     Friend WithEvents DataColumn4 As System.Data.DataColumn
@@ -62,7 +58,6 @@ Partial Public Class frmMain
     Public WithEvents btnOpt As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsFilePass As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents UsrPath As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents btnFileOpen As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsMenu As System.Windows.Forms.ToolStrip
     Friend WithEvents btnShow As System.Windows.Forms.ToolStripButton
@@ -71,32 +66,25 @@ Partial Public Class frmMain
     Friend WithEvents btnOpt2 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtProNm As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtComNm As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents その他OToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnHelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnErrSelectup1 As System.Windows.Forms.Button
     Friend WithEvents txExcel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolStripLabel5 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents cmbObj As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents srclist As System.Windows.Forms.ListView
     Friend WithEvents rowcnt As System.Windows.Forms.ColumnHeader
     Friend WithEvents srclst As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents txtSrc As System.Windows.Forms.TextBox
-    Friend WithEvents txtRow As System.Windows.Forms.TextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btnTestList As System.Windows.Forms.Button
     Friend WithEvents btnRangeDirect As System.Windows.Forms.ToolStripButton
-    Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents lblTotalCnt As System.Windows.Forms.Label
     ''' <summary>
     ''' These grid columns are Public, while lngExcNst is Friend. Keep this in mind before changing
@@ -131,18 +119,14 @@ Partial Public Class frmMain
     Public WithEvents btnReload As System.Windows.Forms.Button
     Friend WithEvents TabCnt As System.Windows.Forms.TabControl
 
-    Private Property udpProdctFlg As Integer = 79394
-
     Dim KANRIFLG As Boolean = False
 
     ' ／／コマンドライン引数にディレクトリを指定しなかった場合
-    Dim mstrRootPath As String              ' ／／定義ファイルパスのルート
     Dim mstrSetSpace As String              ' 空白
 
     Dim mstrOfficeNm As String              ' 会社名
 
     Dim mstrProjectNm As String             ' プロジェクト名
-    Dim mstrFileChk As String = ""          ' 再入力項目格納
     ''' <summary>
     ''' Starts at -1, which is outside every zero-based index, so it cannot be confused with a real
     ''' entry. Compare this with mindexselected, which starts at 0, a valid index.
@@ -157,7 +141,6 @@ Partial Public Class frmMain
     ''' </summary>
     Public gstrEnd As String = ""           ' 終了行
 
-    Dim mindexselected As Integer = 0       ' 選択されたindex値
 
     Private lngPartAreaKbn As Integer       ' 部分取得種別
 
@@ -180,7 +163,6 @@ Partial Public Class frmMain
     Private strAreaEnd As String            ' 範囲終了地点の行
 
     ' 全てのデータ格納
-    Dim FileData() As FileDataType          ' ファイルデータ変数
     ''' <summary>
     ''' FileData is declared without bounds and stays Nothing until it is sized. Check this count
     ''' before indexing it, because a count of 0 means there is no array yet.

@@ -3,7 +3,6 @@ Imports DRAVALIN.Parts.Xml
 Imports DRAVALIN.Parts
 Imports System.IO
 
-Namespace Global.DRAVALIN.Browser
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
@@ -552,4 +551,3 @@ Partial Public Class frmMain
 #End Region
 
 End Class
-End Namespace

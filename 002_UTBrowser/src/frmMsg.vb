@@ -1,0 +1,6 @@
+''' <summary>
+''' The evaluation notice shown before an export.
+''' </summary>
+Public Class frmMsg
+
+End Class

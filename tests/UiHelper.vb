@@ -1,0 +1,52 @@
+Imports UT.Browser
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program's main form as the program does (its default instance) and answers the
+''' modal dialogs that a job opens.
+''' </summary>
+Friend Module UiHelper
+
+    ''' <summary>A fresh default instance of frmMain, shown, so Load has run.</summary>
+    Function StartMain() As frmMain
+        UT.Browser.My.MyProject.Forms.frmMain = Nothing
+        Dim f As frmMain = UT.Browser.My.MyProject.Forms.frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Calls a private member of obj, as its event would.</summary>
+    Function CallPrivate(obj As Object, name As String, ParamArray args As Object()) As Object
+        Return obj.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(obj, args)
+    End Function
+
+    ''' <summary>
+    ''' Runs job; each modal form it opens is answered by answer (default: closed) and its text
+    ''' (a message box's message, or the form's caption) is returned in order.
+    ''' </summary>
+    Function Answering(job As Action, Optional answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If frm.Modal AndAlso frm.Visible AndAlso frm.Tag IsNot "answered" Then
+                                           frm.Tag = "answered"
+                                           Dim field = frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                           seen.Add(If(field Is Nothing, frm.Text, CStr(field.GetValue(frm))))
+                                           If answer Is Nothing Then frm.Close() Else answer(frm)
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+End Module
