@@ -49,4 +49,22 @@ Friend Module UiHelper
         Return seen
     End Function
 
+    ''' <summary>The full path of a file in tests/data.</summary>
+    Function DataFile(name As String) As String
+        Return IO.Path.GetFullPath(IO.Path.Combine("../../../data", name))
+    End Function
+
+    ''' <summary>Writes lines to a new source file, loads it into f as its path box does, and returns f's FileData.</summary>
+    Function LoadLines(f As frmMain, ParamArray lines As String()) As Object
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".vb")
+        IO.File.WriteAllLines(path, lines)
+        f.UsrPath.Text = path
+        Return f.GetType().GetField("FileData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ''' <summary>Column c of every grid row.</summary>
+    Function Column(f As frmMain, c As Integer) As String()
+        Return f.dgTestlist.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(c).Value)).ToArray()
+    End Function
+
 End Module

@@ -1,0 +1,87 @@
+Imports UT.Browser
+
+Public Class SourceFileTests
+
+    Private Const Placeholder As String = "-- ソースファイルのパスを指定してください。"
+
+    <Fact>
+    Public Sub OpeningASourceFileListsItsLines()
+        Dim f = StartMain()
+        Dim drop As New DataObject(DataFormats.FileDrop, New String() {DataFile("Sample.bas")})
+        CallPrivate(f, "srclist_DragDrop", f.srclist, New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Assert.Equal(47, f.srclist.Items.Count)
+        Assert.Equal("Option Explicit", f.srclist.Items(0).SubItems(1).Text)
+        Assert.Contains("Sample.bas [更新日: ", f.srclist.Columns(1).Text)
+
+        ' Enter on a path that does not exist clears the view; on an empty box, the placeholder returns.
+        f.UsrPath.Text = DataFile("missing.bas")
+        CallPrivate(f, "UsrPath_KeyPress", f.UsrPath, New KeyPressEventArgs(ControlChars.Cr))
+        Assert.Equal(0, f.srclist.Items.Count)
+        f.UsrPath.Text = ""
+        CallPrivate(f, "UsrPath_KeyPress", f.UsrPath, New KeyPressEventArgs(ControlChars.Cr))
+        Assert.Equal(Placeholder, f.UsrPath.Text)
+
+        ' Display mode 1 keeps the ATTRIBUTE lines; encoding 1 reads Shift-JIS.
+        Dim sjis = IO.Path.Combine(IO.Path.GetTempPath(), "sjis.bas")
+        IO.File.WriteAllText(sjis, "Attribute VB_Name = ""S""" & vbCrLf & "'◇ 日本語" & vbCrLf, Text.Encoding.GetEncoding("shift-jis"))
+        f.udpShowKbn = 1
+        f.udpEncdKbn = 1
+        f.UsrPath.Text = sjis
+        CallPrivate(f, "UsrPath_KeyPress", f.UsrPath, New KeyPressEventArgs(ControlChars.Cr))
+        Assert.Equal({"Attribute VB_Name = ""S""", "'◇ 日本語"}, f.srclist.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub GeneratingItemsListsEachProcedureBranchLoopAndHandler()
+        Dim f = StartMain()
+        f.UsrPath.Text = DataFile("Sample.bas")
+        Assert.Empty(Answering(Sub() f.btnRead.PerformClick()))
+        Assert.Equal({"関数：", "1", "2", "3", "4", "5", "6", "7", "8", "9", "関数：", "1", "2", "3", "4"}, Column(f, 0))
+        Assert.Equal({"", "処理が正常に完了すること", "IF文に入り処理を継続すること", "ElSEIF文に入り処理を継続すること",
+                      "ELSE文に入り処理を継続すること", "Case文に入り処理を継続すること", "Case Else文に入り処理を継続すること",
+                      " n 回繰り返す", " 100 を超える間", "例外処理文に入り処理を継続すること", "",
+                      "処理が正常に完了すること", "Catch文に入り処理を継続すること", "Finally文に入り処理を継続すること", " 無限"}, Column(f, 3))
+        Assert.Equal({"Calc", "◇ 初期化する"}, Column(f, 1).Take(2))
+        Assert.Equal(" n が 10 を超える", Column(f, 2)(2))
+        Assert.Equal("13件", f.lblTotalCnt.Text)
+        Assert.Equal("9行", f.Label11.Text)
+        Assert.True(f.btnExcel1.Enabled)
+
+        ' No procedure: C004; a path that does not exist: C003.
+        LoadLines(f, "Option Explicit", "Dim x As Integer")
+        Assert.Equal({CmnConst.msg.C004}, Answering(Sub() f.btnRead.PerformClick()))
+        Assert.False(f.btnExcel1.Enabled)
+        f.UsrPath.Text = DataFile("missing.bas")
+        Assert.Equal({CmnConst.msg.C003}, Answering(Sub() f.btnRead.PerformClick()))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NavigatingBetweenItemsAndSource()
+        Dim f = StartMain()
+        f.UsrPath.Text = DataFile("Sample.bas")
+        f.btnRead.PerformClick()
+        ' Entering rows colours the source lines of the item left (step, condition).
+        f.dgTestlist.CurrentCell = f.dgTestlist.Rows(2).Cells(0)
+        f.dgTestlist.CurrentCell = f.dgTestlist.Rows(5).Cells(0)
+        Assert.Equal(Color.DodgerBlue, f.srclist.Items(8).BackColor)
+        Assert.Equal(Color.DarkOrange, f.srclist.Items(9).BackColor)
+        ' A click on the condition column shows that source line.
+        f.dgTestlist.CurrentCell = f.dgTestlist.Rows(5).Cells(2)
+        CallPrivate(f, "dgTestlist_CellClick", f.dgTestlist, New DataGridViewCellEventArgs(2, 5))
+        Assert.Equal("18", f.txtRow.Text)
+        Assert.Equal("        Case 1 ' 1 の場合", f.txtSrc.Text)
+        ' A double-click on a source line moves to its item.
+        f.srclist.FocusedItem = f.srclist.Items(22)
+        CallPrivate(f, "srclist_DoubleClick", f.srclist, EventArgs.Empty)
+        Assert.Equal(7, f.dgTestlist.CurrentRow.Index)
+        ' The next and previous items without a comment.
+        f.btnErrSelect1.PerformClick()
+        Assert.Equal(8, f.dgTestlist.CurrentRow.Index)
+        f.btnErrSelectup1.PerformClick()
+        Assert.Equal(7, f.dgTestlist.CurrentRow.Index)
+        f.Close()
+    End Sub
+
+End Class
