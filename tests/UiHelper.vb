@@ -35,7 +35,7 @@ Friend Module UiHelper
                                            frm.Tag = "answered"
                                            Dim field = frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                            seen.Add(If(field Is Nothing, frm.Text, CStr(field.GetValue(frm))))
-                                           If answer Is Nothing Then frm.Close() Else answer(frm)
+                                           If answer Is Nothing Then frm.Close() Else frm.BeginInvoke(answer, frm)
                                        End If
                                    Next
                                End Sub

@@ -123,13 +123,6 @@ Partial Public Class frmMain
             End If
 
 
-            '-- AREA指定ラベルセット
-            If lngPartAreaKbn = 0 Then
-                lblArea.Text = "全件出力"
-            Else
-                lblArea.Text = strAreaStart & "／" & strAreaEnd
-            End If
-
             ' ファイル判定
             Dim obj As Object = CreateObject("Scripting.FileSystemObject")
 
@@ -162,6 +155,13 @@ Partial Public Class frmMain
             End If
 
             obj = Nothing
+
+            '-- AREA指定ラベルセット(読込みでクリアされた後に設定)
+            If lngPartAreaKbn = 0 Then
+                lblArea.Text = "全件出力"
+            Else
+                lblArea.Text = strAreaStart & "／" & strAreaEnd
+            End If
 
             ' MakeTestView must come before subOutputTest, which returns early when the grid has
             ' no rows and otherwise colours srclist from TestData.
