@@ -109,7 +109,7 @@ Public Class cmnExcel
 
                 arrstrValue(cHEADROW + intLoopRow, 1) = CStr(in_spd.Item(1, intLoopRow).Value)  '試験項目
                 arrstrValue(cHEADROW + intLoopRow, 2) = CStr(in_spd.Item(2, intLoopRow).Value)  '確認条件
-                arrstrValue(cHEADROW + intLoopRow, 5) = CStr(in_spd.Item(3, intLoopRow).Value)  '確認項目（予定結果）
+                arrstrValue(cHEADROW + intLoopRow, 4) = CStr(in_spd.Item(3, intLoopRow).Value)  '確認項目（予定結果）: E列(E:F結合の左上)
             Next
 
             'Workbookオブジェクトを作成してワークシート追加
