@@ -4,7 +4,7 @@ Public Class AccessTests
 
     <Fact>
     Public Sub DatabaseModulesAreListedShownAndGenerateItems()
-        Dim dir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim dir = TempDir()
         Dim db = IO.Path.Combine(dir, "Sales.accdb")
         IO.File.WriteAllText(db, "")
         IO.Directory.CreateDirectory(IO.Path.Combine(dir, "Sales"))

@@ -11,7 +11,7 @@ Public Class ExcelTests
 
     <Fact>
     Public Sub WorkbookModulesAreListedShownAndGenerateItems()
-        Dim dir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim dir = TempDir()
         Dim book = IO.Path.Combine(dir, "Book.xlsm")
         MakeXlsm(book, New Dictionary(Of String, Byte()) From {{"Module1", Source(Module1)}, {"Module2", SpecExample}})
         Dim f = StartMain()

@@ -5,7 +5,7 @@ Public Class ExportTests
 
     ''' <summary>Exports the Sample items with the given Excel option; returns the sheet and the grid.</summary>
     Private Shared Function Export(kind As Long, ByRef f As frmMain) As IXLWorksheet
-        Dim dir = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim dir = TempDir()
         Environment.SetEnvironmentVariable("UTBROWSER_EXCEL_DIR", dir)
         Dim main = StartMain()
         f = main

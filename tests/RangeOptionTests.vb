@@ -47,7 +47,7 @@ Public Class RangeOptionTests
         f.btnRead.PerformClick()
         Assert.Equal("Select Case n／End Select", f.lblArea.Text)
         Assert.Equal({"", "Case文に入り処理を継続すること", "Case Else文に入り処理を継続すること"}, Column(f, 3))
-        Dim data = f.GetType().GetField("FileData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+        Dim data = FileDataOf(f)
         Assert.Equal({0, 1, 1, 0}, {15, 16, 20, 21}.Select(Function(i) CInt(data(i).intAreaflg)))
 
         ' A start string that is not in the source: C001.

@@ -59,7 +59,17 @@ Friend Module UiHelper
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".vb")
         IO.File.WriteAllLines(path, lines)
         f.UsrPath.Text = path
+        Return FileDataOf(f)
+    End Function
+
+    ''' <summary>The lines f has read (its FileData).</summary>
+    Function FileDataOf(f As frmMain) As Object
         Return f.GetType().GetField("FileData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ''' <summary>A new empty folder.</summary>
+    Function TempDir() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
     End Function
 
     ''' <summary>Column c of every grid row.</summary>
