@@ -202,10 +202,21 @@ Public Class ExcelBorder
         End Select
     End Sub
 
-    ''' <summary>xlContinuous (1) draws a thin line, xlLineStyleNone (-4142) removes it.</summary>
+    ''' <summary>
+    ''' xlContinuous (1) draws a thin line, xlLineStyleNone (-4142) removes it; as in Excel, that
+    ''' also removes the facing edge of the cells beside, which is drawn as the same line.
+    ''' </summary>
     Public WriteOnly Property LineStyle As Integer
         Set(ByVal value As Integer)
             SetLine(If(value = -4142, XLBorderStyleValues.None, XLBorderStyleValues.Thin))
+            If value <> -4142 Then Return
+            Dim first = cells.RangeAddress.FirstAddress, last = cells.RangeAddress.LastAddress
+            Select Case edge
+                Case 7 : If first.ColumnNumber > 1 Then cells.FirstColumn().ColumnLeft().Style.Border.RightBorder = XLBorderStyleValues.None
+                Case 8 : If first.RowNumber > 1 Then cells.FirstRow().RowAbove().Style.Border.BottomBorder = XLBorderStyleValues.None
+                Case 9 : If last.RowNumber < XLHelper.MaxRowNumber Then cells.LastRow().RowBelow().Style.Border.TopBorder = XLBorderStyleValues.None
+                Case Else : If last.ColumnNumber < XLHelper.MaxColumnNumber Then cells.LastColumn().ColumnRight().Style.Border.LeftBorder = XLBorderStyleValues.None
+            End Select
         End Set
     End Property
 

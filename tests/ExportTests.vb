@@ -4,12 +4,12 @@ Imports ClosedXML.Excel
 Public Class ExportTests
 
     ''' <summary>Exports the Sample items with the given Excel option; returns the sheet and the grid.</summary>
-    Private Shared Function Export(kind As Long, ByRef f As frmMain) As IXLWorksheet
+    Private Shared Function Export(kind As Long, ByRef f As frmMain, Optional source As String = Nothing) As IXLWorksheet
         Dim dir = TempDir()
         Environment.SetEnvironmentVariable("UTBROWSER_EXCEL_DIR", dir)
         Dim main = StartMain()
         f = main
-        f.UsrPath.Text = DataFile("Sample.bas").Replace("/", "\")
+        f.UsrPath.Text = If(source, DataFile("Sample.bas"))
         f.txtProNm.Text = "Proj"
         f.btnRead.PerformClick()
         f.udpExcGrpKbn = kind
@@ -39,6 +39,16 @@ Public Class ExportTests
         AssertCommon(sheet, f)
         ' Repeated conditions are left blank.
         Assert.Equal({"", "", ""}, {8, 9, 10}.Select(Function(r) sheet.Cell(r, 2).GetString()))
+        f.Close()
+
+        ' A test item and condition that repeat the row above are blanked, with no line between.
+        Dim nested = IO.Path.Combine(TempDir(), "Nested.bas")
+        IO.File.WriteAllLines(nested, {"Sub A(n)", "    Dim x", "    '◇ 手順", "    If n > 1 Then ' 大きい", "        '◇ 内側",
+            "        If n > 2 Then ' さらに", "            x = 1", "        Else ' 他", "            x = 3", "        End If", "    End If", "End Sub"})
+        sheet = Export(0, f, nested)
+        Assert.Equal({"◇ 手順", "", "", "◇ 内側", ""}, {"B7", "B8", "C8", "B9", "B10"}.Select(Function(a) sheet.Cell(a).GetString()))
+        Assert.Equal({XLBorderStyleValues.None, XLBorderStyleValues.None, XLBorderStyleValues.None, XLBorderStyleValues.Thin, XLBorderStyleValues.None},
+                     {"B7", "C7", "D7", "B8", "B9"}.Select(Function(a) sheet.Cell(a).Style.Border.BottomBorder).ToArray())
         f.Close()
     End Sub
 

@@ -20,24 +20,25 @@ Public Class RangeOptionTests
         f.UsrPath.Text = DataFile("Sample.bas")
         f.btnRangeDirect.PerformClick()
         Assert.Equal(1, f.TabCnt.SelectedIndex)
-        Assert.Equal(22, f.lstArea.Items.Count)
+        Assert.Equal(21, f.lstArea.Items.Count)
         ' No selection: C002. Row 0 (全件出力) opens no editor.
         f.lstArea.SelectedItems.Clear()
         Assert.Equal({CmnConst.msg.C002}, Answering(Sub() CallPrivate(f, "lstArea_DoubleClick", f.lstArea, EventArgs.Empty)))
         f.lstArea.Items(0).Selected = True
         Assert.Empty(Answering(Sub() CallPrivate(f, "btnCmt_Click", f.btnCmt, EventArgs.Empty)))
 
-        EditRange(f, 1, "Select Case n", "End Select")
-        Assert.Equal("Select Case n", f.lstArea.Items(1).SubItems(1).Text)
+        ' The last row is edited, saved and used.
+        EditRange(f, 20, "Select Case n", "End Select")
+        Assert.Equal("Select Case n", f.lstArea.Items(20).SubItems(1).Text)
         Assert.Contains("<endAreaSet>End Select</endAreaSet>", IO.File.ReadAllText(IO.Path.Combine(Application.UserAppDataPath, "INI", "INIAREA.xml")))
-        Assert.Equal({1}, f.lstArea.CheckedIndices.Cast(Of Integer))
+        Assert.Equal({20}, f.lstArea.CheckedIndices.Cast(Of Integer))
         ' Cancel changes nothing.
         Answering(Sub() f.btnCmt.PerformClick(),
                   Sub(frm)
                       DirectCast(frm, frmAreaSet).txtFrom.Text = "other"
                       DirectCast(frm, frmAreaSet).btnClose.PerformClick()
                   End Sub)
-        Assert.Equal("Select Case n", f.lstArea.Items(1).SubItems(1).Text)
+        Assert.Equal("Select Case n", f.lstArea.Items(20).SubItems(1).Text)
 
         ' 抽出確認 colours the range: from the start line up to, not including, the end line.
         f.btnAreaSeek.PerformClick()
@@ -99,16 +100,25 @@ Public Class RangeOptionTests
     <Fact>
     Public Sub NamesAreSavedOnCloseAndShownAtTheNextStart()
         Dim f = StartMain()
-        f.txtProNm.Text = "Proj"
-        f.txtComNm.Text = "--"
+        ' A click into a box selects its placeholder, so what is typed replaces it.
+        For Each box In {f.txtProNm, f.txtComNm}
+            box.Text = "--"
+            box.TextBox.Select(2, 0)
+            CallPrivate(box.TextBox, "OnClick", EventArgs.Empty)
+            box.TextBox.SelectedText = box.Name.Substring(3, 3)
+        Next
         f.Close()
         Dim ini As New CmnXml
         Dim path = IO.Path.Combine(Application.UserAppDataPath, "INI", "INI.xml")
-        Assert.Equal({"Proj", ""}, {ini.GetXmlData(path, "SYSTEM", "PROJECT_NM"), ini.GetXmlData(path, "SYSTEM", "OFFICE_NM")})
+        Dim saved = Function() {ini.GetXmlData(path, "SYSTEM", "PROJECT_NM"), ini.GetXmlData(path, "SYSTEM", "OFFICE_NM")}
+        Assert.Equal({"Pro", "Com"}, saved())
         f = StartMain()
-        Assert.Equal({"Proj", "--"}, {f.txtProNm.Text, f.txtComNm.Text})
+        Assert.Equal({"Pro", "Com"}, {f.txtProNm.Text, f.txtComNm.Text})
+        ' The placeholder is saved as no name.
         f.txtProNm.Text = "--"
+        f.txtComNm.Text = "--"
         f.Close()
+        Assert.Equal({"", ""}, saved())
     End Sub
 
     <Fact>

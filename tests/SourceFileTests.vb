@@ -20,6 +20,20 @@ Public Class SourceFileTests
         f.UsrPath.Text = ""
         CallPrivate(f, "UsrPath_KeyPress", f.UsrPath, New KeyPressEventArgs(ControlChars.Cr))
         Assert.Equal(Placeholder, f.UsrPath.Text)
+        ' A click into the box selects the placeholder, so a typed path replaces it and loads.
+        f.UsrPath.TextBox.Select(Placeholder.Length, 0)
+        CallPrivate(f.UsrPath.TextBox, "OnClick", EventArgs.Empty)
+        f.UsrPath.TextBox.SelectedText = DataFile("Sample.bas")
+        Assert.Equal(47, f.srclist.Items.Count)
+
+        ' On the path bar a drag that only enters loads nothing; the drop loads the file.
+        Dim other = IO.Path.Combine(TempDir(), "Other.bas")
+        IO.File.WriteAllLines(other, {"Sub A()", "End Sub"})
+        Dim bar As New DragEventArgs(New DataObject(DataFormats.FileDrop, {other}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        CallPrivate(f, "tsFilePass_DragEnter", f.tsFilePass, bar)
+        Assert.Equal({DragDropEffects.Copy, 47}, {bar.Effect, f.srclist.Items.Count})
+        CallPrivate(f, "tsFilePass_DragDrop", f.tsFilePass, bar)
+        Assert.Equal(2, f.srclist.Items.Count)
 
         ' Display mode 1 keeps the ATTRIBUTE lines; encoding 1 reads Shift-JIS.
         Dim sjis = IO.Path.Combine(IO.Path.GetTempPath(), "sjis.bas")
@@ -62,11 +76,11 @@ Public Class SourceFileTests
         Dim f = StartMain()
         f.UsrPath.Text = DataFile("Sample.bas")
         f.btnRead.PerformClick()
-        ' Entering rows colours the source lines of the item left (step, condition).
+        ' Entering a row colours its own source lines (step, condition) and resets the row left's.
         f.dgTestlist.CurrentCell = f.dgTestlist.Rows(2).Cells(0)
+        Assert.Equal({Color.DodgerBlue, Color.DarkOrange}, {f.srclist.Items(8).BackColor, f.srclist.Items(9).BackColor})
         f.dgTestlist.CurrentCell = f.dgTestlist.Rows(5).Cells(0)
-        Assert.Equal(Color.DodgerBlue, f.srclist.Items(8).BackColor)
-        Assert.Equal(Color.DarkOrange, f.srclist.Items(9).BackColor)
+        Assert.Equal({Color.Honeydew, Color.Honeydew, Color.DodgerBlue, Color.DarkOrange}, {8, 9, 15, 17}.Select(Function(i) f.srclist.Items(i).BackColor).ToArray())
         ' A click on the condition column shows that source line.
         f.dgTestlist.CurrentCell = f.dgTestlist.Rows(5).Cells(2)
         CallPrivate(f, "dgTestlist_CellClick", f.dgTestlist, New DataGridViewCellEventArgs(2, 5))
@@ -76,10 +90,10 @@ Public Class SourceFileTests
         f.srclist.FocusedItem = f.srclist.Items(22)
         CallPrivate(f, "srclist_DoubleClick", f.srclist, EventArgs.Empty)
         Assert.Equal(7, f.dgTestlist.CurrentRow.Index)
-        ' The next and previous items without a comment.
-        f.btnErrSelect1.PerformClick()
+        ' F3 and Shift+F3: the next and previous items without a comment.
+        CallPrivate(f, "frmMain_KeyDown", f, New KeyEventArgs(Keys.F3))
         Assert.Equal(8, f.dgTestlist.CurrentRow.Index)
-        f.btnErrSelectup1.PerformClick()
+        CallPrivate(f, "frmMain_KeyDown", f, New KeyEventArgs(Keys.Shift Or Keys.F3))
         Assert.Equal(7, f.dgTestlist.CurrentRow.Index)
         f.Close()
     End Sub

@@ -18,7 +18,7 @@ Public Class StartTests
         Dim ini = IO.Path.Combine(Application.UserAppDataPath, "INI")
         Assert.True(IO.File.Exists(IO.Path.Combine(ini, "INI.xml")))
         Assert.True(IO.File.Exists(IO.Path.Combine(ini, "INIAREA.xml")))
-        Assert.Equal(22, f.lstArea.Items.Count)
+        Assert.Equal(21, f.lstArea.Items.Count)
         f.Close()
     End Sub
 

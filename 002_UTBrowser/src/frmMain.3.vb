@@ -437,6 +437,10 @@ Partial Public Class frmMain
             ToolTip1.SetToolTip(Me.btnAreaSeek, "抽出確認ボタン：VBソースで抽出範囲を確認します。(F7)")
             ToolTip1.SetToolTip(Me.btnErrSelect1, "コメント未取得項目がある下の行に移動します(F3)")
             ToolTip1.SetToolTip(Me.btnErrSelectup1, "コメント未取得の項目がある上の行に移動します(Shift+F3)")
+            ' Mono raises Click on the TextBox that a ToolStripTextBox hosts, not on the item itself.
+            AddHandler UsrPath.TextBox.Click, AddressOf UsrPath_Click
+            AddHandler txtProNm.TextBox.Click, AddressOf txtProNm_Click
+            AddHandler txtComNm.TextBox.Click, AddressOf txtComNm_Click
             ' Runs the SizeChanged handler once so the layout it sets applies at start, not only
             ' after a resize.
             Call Me.tsFilePass_SizeChanged(sender, e)
@@ -543,6 +547,14 @@ Partial Public Class frmMain
                 End If
                 If btnCmt.Enabled Then
                     Call btnCmt_Click(sender, e)
+                End If
+            Case Keys.F3 'コメント未取得の下の行へ
+                If btnErrSelect1.Enabled Then
+                    Call btnErrSelect1_Click(sender, e)
+                End If
+            Case Keys.Shift Or Keys.F3 'コメント未取得の上の行へ
+                If btnErrSelectup1.Enabled Then
+                    Call btnErrSelectup1_Click(sender, e)
                 End If
         End Select
 

@@ -361,24 +361,25 @@ Partial Public Class frmMain
 
         Try
             ' Columns 4, 5 and 6 hold the srclist indexes of the step, condition and check lines.
-            ' Column 0 holds the item number and column 8 picks the step colour. An index outside
-            ' srclist throws, and the Catch passes it on unchanged.
-            lngCmt_ExamNo = CInt(dgTestlist.CurrentRow.Cells(4).Value)
-            lngCmt_JgCon = CInt(dgTestlist.CurrentRow.Cells(5).Value)
-            lngCmt_JgItm = CInt(dgTestlist.CurrentRow.Cells(6).Value)
+            ' Column 0 holds the item number and column 8 picks the step colour. SelectedRows(0) is
+            ' still the row being left (CurrentRow is already the row entered under Mono); the row
+            ' entered is e.RowIndex. An index outside srclist throws, and the Catch passes it on.
+            lngCmt_ExamNo = CInt(dgTestlist.SelectedRows(0).Cells(4).Value)
+            lngCmt_JgCon = CInt(dgTestlist.SelectedRows(0).Cells(5).Value)
+            lngCmt_JgItm = CInt(dgTestlist.SelectedRows(0).Cells(6).Value)
 
-            strKouBan = dgTestlist(0, CInt(dgTestlist.SelectedRows.Item(0).Index.ToString)).Value
-            lngSel_ExamNo = dgTestlist.Item(4, CInt(dgTestlist.SelectedRows.Item(0).Index.ToString)).Value
-            lngSel_JgCon = dgTestlist.Item(5, CInt(dgTestlist.SelectedRows.Item(0).Index.ToString)).Value
-            lngSel_JgItm = dgTestlist.Item(6, CInt(dgTestlist.SelectedRows.Item(0).Index.ToString)).Value
-            strRowEnter = dgTestlist.Item(8, CInt(dgTestlist.SelectedRows.Item(0).Index.ToString)).Value
+            strKouBan = dgTestlist(0, e.RowIndex).Value
+            lngSel_ExamNo = dgTestlist.Item(4, e.RowIndex).Value
+            lngSel_JgCon = dgTestlist.Item(5, e.RowIndex).Value
+            lngSel_JgItm = dgTestlist.Item(6, e.RowIndex).Value
+            strRowEnter = dgTestlist.Item(8, e.RowIndex).Value
 
             '描画凍結
             With srclist
                 .BeginUpdate()
 
-                ' Positions from CurrentRow are repainted Honeydew first, and only then do the
-                ' positions from SelectedRows(0) get their strong colours. If these steps were
+                ' Positions of the row left are repainted Honeydew first, and only then do the
+                ' positions of the row entered get their strong colours. If these steps were
                 ' swapped, the base colour would overwrite the new highlight.
                 .Items(lngCmt_ExamNo).BackColor = Color.Honeydew
                 .Items(lngCmt_ExamNo).ForeColor = Color.Black
@@ -464,9 +465,9 @@ Partial Public Class frmMain
         '戻り値    : なし
 
         Dim obj As Object
-        ' The greedy .* runs to the last backslash, so group 1 is the file name: C:\src\a.vb gives
-        ' a.vb. A path with no backslash gives an empty name.
-        Dim mch As System.Text.RegularExpressions.Match = New Regex(".*\\([^\\]*)", RegexOptions.Compiled Or RegexOptions.IgnoreCase).Match(UsrPath.Text)
+        ' The greedy .* runs to the last backslash or slash, so group 1 is the file name: C:\src\a.vb
+        ' and /src/a.vb give a.vb. A path with neither gives an empty name.
+        Dim mch As System.Text.RegularExpressions.Match = New Regex(".*[\\/]([^\\/]*)", RegexOptions.Compiled Or RegexOptions.IgnoreCase).Match(UsrPath.Text)
         Dim filename As String = mch.Groups(1).Value
         Dim COMMENT As String = ""
         Dim PRONAME As String = ""
@@ -576,14 +577,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsFilePass_DragDrop(sender As Object, e As DragEventArgs) Handles tsFilePass.DragDrop
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            e.Effect = DragDropEffects.Copy
-        Else
-            e.Effect = DragDropEffects.None
-        End If
-    End Sub
-
-    Private Sub tsFilePass_DragEnter(sender As Object, e As DragEventArgs) Handles tsFilePass.DragEnter
         Dim files() As String = _
                CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 
@@ -594,6 +587,14 @@ Partial Public Class frmMain
         End If
 
 
+    End Sub
+
+    Private Sub tsFilePass_DragEnter(sender As Object, e As DragEventArgs) Handles tsFilePass.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     '' ツールストリップのサイズが変更されたときに文章の長さも自動で変える
