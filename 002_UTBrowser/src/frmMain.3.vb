@@ -437,7 +437,7 @@ Partial Public Class frmMain
             ToolTip1.SetToolTip(Me.btnAreaSeek, "抽出確認ボタン：VBソースで抽出範囲を確認します。(F7)")
             ToolTip1.SetToolTip(Me.btnErrSelect1, "コメント未取得項目がある下の行に移動します(F3)")
             ToolTip1.SetToolTip(Me.btnErrSelectup1, "コメント未取得の項目がある上の行に移動します(Shift+F3)")
-            ' Mono raises Click on the TextBox that a ToolStripTextBox hosts, not on the item itself.
+            ' Mono raises Click on the TextBox that a ToolStripTextBox hosts, not on the item.
             AddHandler UsrPath.TextBox.Click, AddressOf UsrPath_Click
             AddHandler txtProNm.TextBox.Click, AddressOf txtProNm_Click
             AddHandler txtComNm.TextBox.Click, AddressOf txtComNm_Click

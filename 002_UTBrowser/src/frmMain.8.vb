@@ -465,8 +465,8 @@ Partial Public Class frmMain
         '戻り値    : なし
 
         Dim obj As Object
-        ' The greedy .* runs to the last backslash or slash, so group 1 is the file name: C:\src\a.vb
-        ' and /src/a.vb give a.vb. A path with neither gives an empty name.
+        ' The greedy .* runs to the last backslash or slash, so group 1 is the file name:
+        ' C:\src\a.vb and /src/a.vb give a.vb. A path with neither gives an empty name.
         Dim mch As System.Text.RegularExpressions.Match = New Regex(".*[\\/]([^\\/]*)", RegexOptions.Compiled Or RegexOptions.IgnoreCase).Match(UsrPath.Text)
         Dim filename As String = mch.Groups(1).Value
         Dim COMMENT As String = ""

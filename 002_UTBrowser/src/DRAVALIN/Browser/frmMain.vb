@@ -458,9 +458,9 @@ Partial Public Class frmMain
             .Items.Clear()
             .CheckBoxes = True
 
-            ' Builds a fixed 21 rows (0 to 20), as many as the INIAREA.xml that frmMain_Load seeds,
-            ' each with sub-items 1 and 2 for the from and end areas. showlstArea writes by row
-            ' number, so INIAREA.xml must hold no more than 21 rows or the item index goes out of range.
+            ' Builds a fixed 21 rows (0 to 20), as many as the INIAREA.xml that frmMain_Load
+            ' seeds, each with sub-items 1 and 2 for the from and end areas. showlstArea writes by
+            ' row number, so INIAREA.xml must hold no more than 21 rows or the index goes out of range.
             For i = 0 To 20
                 .Items.Add("")
                 .Items(i).Checked = False
