@@ -100,6 +100,13 @@ Public Class RangeOptionTests
     <Fact>
     Public Sub NamesAreSavedOnCloseAndShownAtTheNextStart()
         Dim f = StartMain()
+        ' Both boxes are drawn at the width the strip gives them, and a wider window widens them.
+        Dim widths = Function() {f.txtProNm.TextBox.Width, f.txtComNm.TextBox.Width}
+        Dim atStart = widths()
+        Assert.All(atStart, Sub(w) Assert.InRange(w, 150, 1000))
+        f.Width += 200
+        Application.DoEvents()
+        Assert.Equal({atStart(0) + 100, atStart(1) + 100}, widths())
         ' A click into a box selects its placeholder, so what is typed replaces it.
         For Each box In {f.txtProNm, f.txtComNm}
             box.Text = "--"

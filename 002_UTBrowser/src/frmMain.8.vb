@@ -624,6 +624,9 @@ Partial Public Class frmMain
         ' width such as 301 gives 150.5, which converts to 150 for each box.
         txtProNm.Width = lngPartWidth / 2
         txtComNm.Width = lngPartWidth / 2
+        ' Mono lays each box out at its hosted TextBox's preferred size: hold that at the width set.
+        txtProNm.TextBox.MinimumSize = New Size(txtProNm.Width, 0)
+        txtComNm.TextBox.MinimumSize = New Size(txtComNm.Width, 0)
 
     End Sub
 
