@@ -18,6 +18,12 @@ Public Class AccessTests
         Assert.Equal({"Option Compare Database", "Sub Save()", "    Do While x ' 繰り返す", "    Loop", "End Sub"}, f.srclist.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
         f.btnRead.PerformClick()
         Assert.Equal({"Save", " 繰り返す"}, {Column(f, 1)(0), Column(f, 3)(1)})
+        ' A module that could not be read (a module file was locked) is read on the next try.
+        Using locked As New IO.FileStream(IO.Path.Combine(dir, "Sales", "Orders.bas"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+            Assert.Single(Answering(Sub() f.cmbObj.SelectedIndex = 0))
+        End Using
+        Assert.Empty(Answering(Sub() f.btnRead.PerformClick()))
+        Assert.Equal("Load", Column(f, 1)(0))
         ' A database that cannot be opened.
         IO.File.Delete(db)
         Dim other = IO.Path.Combine(dir, "Gone.mdb")

@@ -20,8 +20,19 @@ Public Class CommentRuleTests
     <InlineData(" END TRY ", 32)>
     <InlineData(" TRY ", 33)>
     <InlineData(" MSGBOX "" NEXT "" ", 0)>
+    <InlineData(" MSGBOX "" NEXT "" & "" NEXT "" ", 0)>
+    <InlineData(" WEND ", 10)>
+    <InlineData(" ON ERROR RESUME NEXT ", 0)>
+    <InlineData(" ON ERROR GOTO ERRH ", 34)>
     Public Sub SrcChkCodes(src As String, code As Integer)
         Assert.Equal(code, New cmnFnc().SrcChk(src))
+    End Sub
+
+    <Fact>
+    Public Sub AnExitLineStartsNoProcedure()
+        Dim name As String = Nothing
+        Assert.False(New cmnFnc().fncSubNGet(5, " EXIT SUB ", "    Exit Sub", name))
+        Assert.Equal("", name)
     End Sub
 
     <Fact>

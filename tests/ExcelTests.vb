@@ -23,6 +23,12 @@ Public Class ExcelTests
         Assert.Equal({"Hello", " 正の数"}, {Column(f, 1)(0), Column(f, 2)(1)})
         f.cmbObj.SelectedIndex = 1
         Assert.Equal({SpecExampleText}, Lines(f))
+        ' A module that could not be read (the workbook was locked) is read on the next try.
+        Using locked As New IO.FileStream(book, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+            Assert.Single(Answering(Sub() f.cmbObj.SelectedIndex = 0))
+        End Using
+        Assert.Empty(Answering(Sub() f.btnRead.PerformClick()))
+        Assert.Equal("Hello", Column(f, 1)(0))
 
         ' A .xls keeps the project under _VBA_PROJECT_CUR; a workbook without one has no modules.
         MakeXls(IO.Path.Combine(dir, "Old.xls"), New Dictionary(Of String, Byte()) From {{"Sheet1", Source("Sub A()", "End Sub")}})

@@ -43,6 +43,16 @@ Public Class SourceFileTests
         f.UsrPath.Text = sjis
         CallPrivate(f, "UsrPath_KeyPress", f.UsrPath, New KeyPressEventArgs(ControlChars.Cr))
         Assert.Equal({"Attribute VB_Name = ""S""", "'◇ 日本語"}, f.srclist.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+
+        ' A file that cannot be read is reported and leaves the list released (Mono keeps
+        ' BeginUpdate's state in ListView's field updating).
+        Using locked As New IO.FileStream(other, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
+            Assert.Single(Answering(Sub() f.UsrPath.Text = other))
+        End Using
+        Assert.False(CBool(GetType(ListView).GetField("updating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.srclist)))
+        ' Show with an empty path box opens the file dialog.
+        f.UsrPath.Text = ""
+        Assert.Equal({"ファイルを選択してください"}, Answering(Sub() f.btnShow.PerformClick()))
         f.Close()
     End Sub
 
@@ -61,6 +71,14 @@ Public Class SourceFileTests
         Assert.Equal("13件", f.lblTotalCnt.Text)
         Assert.Equal("9行", f.Label11.Text)
         Assert.True(f.btnExcel1.Enabled)
+
+        ' Wend closes its loop; Resume Next and a quoted " next " close no block.
+        LoadLines(f, "Option Explicit", "", "Sub B(n)", "    On Error GoTo ErrH", "    If n > 0 Then ' 正",
+                  "        On Error Resume Next", "    End If", "    While n > 5 ' 超える間", "    Wend",
+                  "    MsgBox "" next "" & "" next """, "ErrH:", "    If n Then ' 残る", "    End If", "End Sub")
+        f.btnRead.PerformClick()
+        Assert.Equal({"", "IF文に入り処理を継続すること", " 超える間", "例外処理文に入り処理を継続すること",
+                      "IF文に入り処理を継続すること"}, Column(f, 3))
 
         ' No procedure: C004; a path that does not exist: C003.
         LoadLines(f, "Option Explicit", "Dim x As Integer")

@@ -74,13 +74,13 @@ Public Class CmnConst
         Public Const UpNest As String = " IF , SELECT , FOR , WHILE , DO "
 
         ''条件文展開種別（END IF から順に、NEXT まで）
-        Public Const DownNest As String = " END IF , END SELECT , NEXT , WHEND , END WHILE , LOOP "
+        Public Const DownNest As String = " END IF , END SELECT , NEXT , WEND , END WHILE , LOOP "
 
         ''開始から終了まで存在する中間処理
         Public Const PART As String = " ELSEIF , CASE , ELSE "
 
         ''エラー処理文種別
-        Public Const [Exception] As String = " CATCH , FINALLY , END TRY , TRY , ON ERR GOTO "
+        Public Const [Exception] As String = " CATCH , FINALLY , END TRY , TRY , ON ERROR GOTO "
 
         '単位の制御文種別
         Public Const UnitTHEN As String = " THEN "

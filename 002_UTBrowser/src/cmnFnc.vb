@@ -47,13 +47,13 @@ Class cmnFnc
             End If
 
             ' Any line containing " SUB " or " FUNCTION " is accepted, whatever word comes before
-            ' it. Split keeps the spaces, so " SUBTOTAL" does not match.
+            ' it, except END and EXIT. Split keeps the spaces, so " SUBTOTAL" does not match.
             ssubchk = Split(" SUB , FUNCTION ", ",")
-            sendsubchk = Split(" END SUB , END FUNCTION ", ",")
+            sendsubchk = Split(" END SUB , END FUNCTION , EXIT SUB , EXIT FUNCTION ", ",")
             For i = 0 To ssubchk.Length - 1
                 If inSrc.ToString.LastIndexOf(ssubchk(i)) >= 0 Then
-                    ' " END SUB " contains " SUB ", so end lines would otherwise be read as a
-                    ' procedure start. They return False with an empty name.
+                    ' " END SUB " and " EXIT SUB " contain " SUB ", so end and exit lines would
+                    ' otherwise be read as a procedure start. They return False with an empty name.
                     For j As Integer = 0 To sendsubchk.Length - 1
                         If inSrc.ToString.Contains(sendsubchk(j)) Then
                             return False
@@ -157,7 +157,7 @@ Class cmnFnc
         outGetCom = ""
         outGetComFlg = 0
         'コメント不要項目
-        wsComLine = Split(" IF , SELECT , FOR , WHILE , DO , END IF , END SELECT , NEXT , WHEND , END WHILE , LOOP , ELSEIF , CASE , ELSE , PRIVATE SUB , PUBLIC SUB , PRIVATE FUNCTION , PUBLIC FUNCTION , SUB , FUNCTION , CATCH , FINALLY , END TRY , TRY , ON ERR GOTO ," & udpOnErrLbl, ",")
+        wsComLine = Split(" IF , SELECT , FOR , WHILE , DO , END IF , END SELECT , NEXT , WEND , END WHILE , LOOP , ELSEIF , CASE , ELSE , PRIVATE SUB , PUBLIC SUB , PRIVATE FUNCTION , PUBLIC FUNCTION , SUB , FUNCTION , CATCH , FINALLY , END TRY , TRY , ON ERROR GOTO ," & udpOnErrLbl, ",")
 
         ''コメント記号
         If frmMain.udpCmtKbn = 1 Then
@@ -495,7 +495,7 @@ Class cmnFnc
     ''' <summary>
     ''' Return codes: 0 none or single-line IF, 3 block IF, 6 SELECT, 7 FOR, 8 WHILE, 9 DO, 10 block
     ''' end, 22 ELSEIF, 23 CASE, 24 CASE ELSE, 20 ELSE, 30 CATCH, 31 FINALLY, 32 END TRY, 33 TRY, 34
-    ''' the ON ERR entry or a handler label. Block openers must start the line. The other keywords
+    ''' ON ERROR GOTO or a handler label. Block openers must start the line. The other keywords
     ''' may appear anywhere outside quotes.
     ''' </summary>
     Public Function SrcChk(inSrc As String) As Integer
@@ -515,12 +515,12 @@ Class cmnFnc
         'IFブロックで使用される要素か？
         sIFchk = Split(" IF , SELECT , FOR , WHILE , DO ", ",")
         '終端ブロックで使用される要素か？
-        sNexchk = Split(" END IF , END SELECT , NEXT , WHEND , END WHILE , LOOP ", ",")
+        sNexchk = Split(" END IF , END SELECT , NEXT , WEND , END WHILE , LOOP ", ",")
         'elseifブロックで使用される要素か？
         selsechk = Split(" ELSEIF , CASE , ELSE ", ",")
         'その他サーチ文字列の検索
         wbEndChk = False
-        sCodechk = Split(" CATCH , FINALLY , END TRY , TRY , ON ERR GOTO ," & udpOnErrLbl, ",")
+        sCodechk = Split(" CATCH , FINALLY , END TRY , TRY , ON ERROR GOTO ," & udpOnErrLbl, ",")
 
         SrcChk = 0
 
@@ -569,10 +569,11 @@ Class cmnFnc
         Next
 
         '終端文字のチェック
+        ' " RESUME NEXT " contains " NEXT " but ends no block.
         For wChk = 0 To sNexchk.Length - 1
             wbEndChk = srcKeyChk(inSrc, sNexchk(wChk))
 
-            If wbEndChk = True Then
+            If wbEndChk = True And Not srcKeyChk(inSrc, " RESUME NEXT ") Then
                 SrcChk = 10
                 Exit Function
             End If
@@ -643,14 +644,17 @@ Class cmnFnc
         Dim srcstr As String
         srcstr = insrc
         Dim cntw As Integer
+        Dim wStart As Integer = 1
         ' InStr finds an empty key at any position, so without this guard every line would count
         ' as a match. The empty last entry produced when the handler-label list is empty relies on
         ' this returning False.
         If inkey = "" Then '抜けてしまうため
             Exit Function
         End If
-        While (InStr(srcstr, inkey))
-            wStrLen = InStr(srcstr, inkey)
+        ' Each occurrence is looked for in insrc itself, after the one before, so its position
+        ' and the quotes counted before it refer to the same line.
+        While (InStr(wStart, insrc, inkey))
+            wStrLen = InStr(wStart, insrc, inkey)
             ' Counts the quotes in the text before the key, since Mid stops at the key's first
             ' character. Example: in ` MSG " NEXT "` with key " NEXT ", that text holds one quote,
             ' so the key lies inside a literal.
@@ -663,7 +667,7 @@ Class cmnFnc
                 Exit While
             Else
                 wbEndChk = False
-                srcstr = Mid(insrc, 1, wStrLen) & Mid(insrc, wStrLen + inkey.Length)
+                wStart = wStrLen + 1
 
             End If
         End While

@@ -584,6 +584,7 @@ Partial Public Class frmMain
                 udpProdctFlg = frm.udpProdctFlg
                 Me.Text = "UT.Browser  - VB VBA 単体試験項目表作成支援ツール -"
             End If
+            frm.Dispose()
 
         Catch
             ' Rethrows unchanged; the Try adds no handling.

@@ -170,11 +170,11 @@ Partial Public Class frmMain
     ''' <summary>フォルダ選択ダイアログボックス表示</summary>
     Private Sub btnFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFileOpen.Click
         ' The dialog starts in the current file's folder only when the path is not the placeholder
-        ' and that folder exists.
+        ' or empty and that folder exists.
         Dim dlg As New OpenFileDialog()
 
         '初期表示するパス。無ければ指定なし
-        If UsrPath.Text = DEF_FILEPATH Then
+        If UsrPath.Text = DEF_FILEPATH Or UsrPath.Text = "" Then
         ElseIf Directory.Exists(Path.GetDirectoryName(UsrPath.Text)) Then
             'ファイルの指定がある場合はそのパスを設定する。
             dlg.InitialDirectory = Path.GetDirectoryName(UsrPath.Text)
@@ -311,6 +311,7 @@ Partial Public Class frmMain
         Dim FileLine As Integer = 0
         Dim intAreaflg As Integer = 0
         Dim comStart As Integer = 0
+        Dim objForm As frmPrcess = Nothing
         Try
             strWork = strAreaStart & udpShowKbn.ToString & udpEncdKbn.ToString & strAreaEnd _
                                         & UsrPath.Text _
@@ -321,7 +322,7 @@ Partial Public Class frmMain
                 GoTo funcReturn
             End If
 
-            Dim objForm As New frmPrcess
+            objForm = New frmPrcess
             objForm.udpNewRange = 0
             objForm.udpPrcName = "ファイル読込み"
 
@@ -509,6 +510,9 @@ Partial Public Class frmMain
             Else
                 chkData.Dispose()
             End If
+            ' The list is released and the progress form closed, as on success.
+            srclist.EndUpdate()
+            If Not IsNothing(objForm) Then objForm.Dispose()
             MsgBox(excp.Message.ToString)
         End Try
 funcReturn:

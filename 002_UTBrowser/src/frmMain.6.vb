@@ -44,6 +44,7 @@ Partial Public Class frmMain
         'Excel用
         Dim xlApp As Object                   'Excelアプリケーション格納用オブジェクト
         Dim objXBooks As Object               'Excelワークブック格納用オブジェクト
+        Dim clsPrcess As frmPrcess = Nothing
 
         '表示対象未選択なら処理終了
         If cmbObj.SelectedIndex = -1 Then
@@ -65,7 +66,7 @@ Partial Public Class frmMain
 
             'プログレス表示用
             '----------------------------------------------------------
-            Dim clsPrcess As New frmPrcess
+            clsPrcess = New frmPrcess
             '開始値設定
             clsPrcess.udpNewRange = 0
             clsPrcess.udpPrcName = "ファイル読込み"
@@ -75,8 +76,8 @@ Partial Public Class frmMain
             'ファイル初期化
             bClear()
 
-            ' The key is stored before the workbook is opened, so it stays set even if the reading
-            ' below fails.
+            ' The key is stored before the workbook is opened; if the reading below fails, the
+            ' Catch clears it so the same file and module can be read again.
             mstrFileChk = strFileChk
             mstrFileIndex = cmbObj.SelectedIndex
 
@@ -236,6 +237,7 @@ Partial Public Class frmMain
 
             clsPrcess.Dispose()
         Catch expr As Exception
+            mstrFileChk = ""
             MsgBox(" エクセルファイルを開くことができませんでした。" & vbCrLf & _
                    " 下記のような原因が考えられます。" & vbCrLf & _
                    "　　・エクセルがインストールされていない" & vbCrLf & _
@@ -246,6 +248,7 @@ Partial Public Class frmMain
         Finally
             'ファイルのクローズ
             srclist.EndUpdate()
+            If Not IsNothing(clsPrcess) Then clsPrcess.Dispose()
             '----------------------------------------------------------
             If Not IsNothing(objXBooks) Then
                 ' Close(False) discards any changes without a save prompt.
@@ -297,6 +300,7 @@ Partial Public Class frmMain
         'Access用
         Dim objX As Object                  'Accessアプリケーション格納用オブジェクト
         Dim objData As Object
+        Dim clsPrcess As frmPrcess = Nothing
 
         '表示対象未選択なら処理終了
         If cmbObj.SelectedIndex = -1 Then
@@ -309,7 +313,7 @@ Partial Public Class frmMain
             'ファイルの最終更新日,時間 + セル範囲設定
             strFileChk = strAreaStart & udpShowKbn.ToString & udpEncdKbn.ToString & strAreaEnd & UsrPath.Text & Format(File.GetLastWriteTime(UsrPath.Text), "yyyy/MM/dd HH:mm:ss") & cmbObj.SelectedIndex
             ' Same cache key and early exit as the Excel reader; the key is stored below before
-            ' the database opens.
+            ' the database opens and cleared again if the reading fails.
             If mstrFileChk = strFileChk And cmbObj.SelectedIndex = mstrFileIndex Then
                 Exit Sub
             End If
@@ -319,7 +323,7 @@ Partial Public Class frmMain
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             'プログレス表示用
             '----------------------------------------------------------
-            Dim clsPrcess As New frmPrcess
+            clsPrcess = New frmPrcess
             '開始値設定
             clsPrcess.udpNewRange = 0
             clsPrcess.udpPrcName = "ファイル読込み"
@@ -468,6 +472,7 @@ Partial Public Class frmMain
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch expr As Exception
+            mstrFileChk = ""
             MsgBox(" アクセスファイルを開くことができませんでした。" & vbCrLf & _
                    " 下記のような原因が考えられます。" & vbCrLf & _
                    "　　・アクセスがインストールされていない" & vbCrLf & _
@@ -478,6 +483,7 @@ Partial Public Class frmMain
         Finally
             'ファイルのクローズ
             srclist.EndUpdate()
+            If Not IsNothing(clsPrcess) Then clsPrcess.Dispose()
             '----------------------------------------------------------
             If Not IsNothing(objX) Then
                 'Access終了

@@ -1240,6 +1240,7 @@ Partial Public Class frmMain
                                                     If ExmCd >= 0 Then
                                                         ReDim Preserve DataMake(ExmCd)
                                                     Else
+                                                        ExmCd = 0
                                                         ReDim Preserve DataMake(0)
                                                     End If
 

@@ -295,7 +295,7 @@ Partial Public Class frmMain
             ' テストケース項目に必要な行に色を付与
             For lngCnt2 = 0 To TestData.Length - 1
 
-                ' Only items inside the chosen area (Areaflg = 1) colour source lines. The three
+                ' Only items inside the chosen area (Areaflg = 1) colour source lines. The four
                 ' checks below never colour positions 0 or 1.
                 If TestData(lngCnt2).Areaflg = 1 Then
 
@@ -314,7 +314,8 @@ Partial Public Class frmMain
                     End If
 
                     If TestData(lngCnt2).lngJgItm_ComNo = TestData(lngCnt2).lngJgCon_ComNo And _
-                       Not TestData(lngCnt2).lngJgItm_ComNo = TestData(lngCnt2).lngExam_ComNo Then
+                       Not TestData(lngCnt2).lngJgItm_ComNo = TestData(lngCnt2).lngExam_ComNo And _
+                       TestData(lngCnt2).lngJgCon_ComNo > 1 Then
 
                         .Items(TestData(lngCnt2).lngJgCon_ComNo).BackColor = Color.Honeydew
                         .Items(TestData(lngCnt2).lngJgCon_ComNo).ForeColor = Color.Black
