@@ -573,7 +573,7 @@ Class cmnFnc
         For wChk = 0 To sNexchk.Length - 1
             wbEndChk = srcKeyChk(inSrc, sNexchk(wChk))
 
-            If wbEndChk = True And Not srcKeyChk(inSrc, " RESUME NEXT ") Then
+            If wbEndChk = True AndAlso Not srcKeyChk(inSrc, " RESUME NEXT ") Then
                 SrcChk = 10
                 Exit Function
             End If

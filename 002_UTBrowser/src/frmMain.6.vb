@@ -238,6 +238,7 @@ Partial Public Class frmMain
             clsPrcess.Dispose()
         Catch expr As Exception
             mstrFileChk = ""
+            If Not IsNothing(clsPrcess) Then clsPrcess.Dispose()
             MsgBox(" エクセルファイルを開くことができませんでした。" & vbCrLf & _
                    " 下記のような原因が考えられます。" & vbCrLf & _
                    "　　・エクセルがインストールされていない" & vbCrLf & _
@@ -248,7 +249,6 @@ Partial Public Class frmMain
         Finally
             'ファイルのクローズ
             srclist.EndUpdate()
-            If Not IsNothing(clsPrcess) Then clsPrcess.Dispose()
             '----------------------------------------------------------
             If Not IsNothing(objXBooks) Then
                 ' Close(False) discards any changes without a save prompt.
@@ -473,6 +473,7 @@ Partial Public Class frmMain
 
         Catch expr As Exception
             mstrFileChk = ""
+            If Not IsNothing(clsPrcess) Then clsPrcess.Dispose()
             MsgBox(" アクセスファイルを開くことができませんでした。" & vbCrLf & _
                    " 下記のような原因が考えられます。" & vbCrLf & _
                    "　　・アクセスがインストールされていない" & vbCrLf & _
@@ -483,7 +484,6 @@ Partial Public Class frmMain
         Finally
             'ファイルのクローズ
             srclist.EndUpdate()
-            If Not IsNothing(clsPrcess) Then clsPrcess.Dispose()
             '----------------------------------------------------------
             If Not IsNothing(objX) Then
                 'Access終了
