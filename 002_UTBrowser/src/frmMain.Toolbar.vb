@@ -1,6 +1,4 @@
 Imports UT.Browser
-Imports DRAVALIN.Parts.Xml
-Imports DRAVALIN.Parts
 Imports System.IO
 
 Partial Public Class frmMain
