@@ -535,7 +535,7 @@ Class cmnFnc
                         ThenPos = InStr(inSrc, " THEN ")
                         If ThenPos < 1 Then
 
-                            SrcChk = 3
+                            SrcChk = CmnConst.State.IF_THEN
                             Exit Function
                         Else
                             '次の文字列検索
@@ -544,24 +544,24 @@ Class cmnFnc
                                 SrcChk = 0
                                 Exit Function
                             Else
-                                SrcChk = 3
+                                SrcChk = CmnConst.State.IF_THEN
                                 Exit Function
                             End If
                         End If
                     Case 1
-                        SrcChk = 6
+                        SrcChk = CmnConst.State.SELECT_CASE
                         Exit Function
 
                     Case 2
-                        SrcChk = 7
+                        SrcChk = CmnConst.State.cForLOOP
                         Exit Function
 
                     Case 3
-                        SrcChk = 8
+                        SrcChk = CmnConst.State.cWhileLOOP
                         Exit Function
 
                     Case 4
-                        SrcChk = 9
+                        SrcChk = CmnConst.State.cDoLOOP
                         Exit Function
                 End Select
 
@@ -574,7 +574,7 @@ Class cmnFnc
             wbEndChk = srcKeyChk(inSrc, sNexchk(wChk))
 
             If wbEndChk = True AndAlso Not srcKeyChk(inSrc, " RESUME NEXT ") Then
-                SrcChk = 10
+                SrcChk = CmnConst.State.cNstDown
                 Exit Function
             End If
         Next
@@ -585,7 +585,7 @@ Class cmnFnc
             If wbEndChk = True Then
                 Select Case wChk
                     Case 0
-                        SrcChk = 22
+                        SrcChk = CmnConst.State.pElseif_then
                         Exit Function
                     Case 1
                         ' Searching from the last character of " CASE " keeps its trailing space,
@@ -593,14 +593,14 @@ Class cmnFnc
                         ' Mid from 1 + 6 - 1 = 6 gives " ELSE ".
                         wbEndChk = srcKeyChk(Mid(inSrc, InStr(inSrc, selsechk(wChk)) + selsechk(wChk).Length - 1), " ELSE ")
                         If wbEndChk = True Then
-                            SrcChk = 24
+                            SrcChk = CmnConst.State.pCase_else
                             Exit Function
                         Else
-                            SrcChk = 23
+                            SrcChk = CmnConst.State.pCase_only
                             Exit Function
                         End If
                     Case 2
-                        SrcChk = 20
+                        SrcChk = CmnConst.State.pElse
                         Exit Function
                 End Select
             End If
@@ -613,19 +613,19 @@ Class cmnFnc
             If wbEndChk = True Then
                 Select Case wChk
                     Case 0
-                        SrcChk = 30
+                        SrcChk = CmnConst.State.errCatch
                         Exit Function
                     Case 1
-                        SrcChk = 31
+                        SrcChk = CmnConst.State.errFinally
                         Exit Function
                     Case 2
-                        SrcChk = 32
+                        SrcChk = CmnConst.State.errEndtry
                         Exit Function
                     Case 3
-                        SrcChk = 33
+                        SrcChk = CmnConst.State.errTry
                         Exit Function
                     Case Else
-                        SrcChk = 34
+                        SrcChk = CmnConst.State.erronErrGoToLbl
                         Exit Function
                 End Select
 
