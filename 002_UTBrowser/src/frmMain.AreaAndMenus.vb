@@ -13,7 +13,7 @@ Partial Public Class frmMain
         With lstArea
             '選択した場合のみ受け取り
             If lstArea.CheckedItems.Count = 1 Then
-                mindexselected = CInt(lstArea.CheckedIndices(0).ToString)
+                mindexselected = lstArea.CheckedIndices(0)
             End If
         End With
     End Sub
@@ -26,7 +26,7 @@ Partial Public Class frmMain
 
         With lstArea
             If .SelectedItems.Count > 0 Then
-                indexselected = .SelectedIndices(0).ToString
+                indexselected = .SelectedIndices(0)
 
                 'コメント記述者数に合わせたリスト判断、行へフォーカス設定SubItems
                 gstrFrom = .Items(indexselected).SubItems(1).Text
@@ -67,7 +67,7 @@ Partial Public Class frmMain
             MessageBox.Show("変更するデータをリストから選択してください。", "更新の確認")
             Exit Sub
         End If
-        indexselected = lstArea.SelectedIndices(0).ToString
+        indexselected = lstArea.SelectedIndices(0)
 
         gstrFrom = lstArea.Items(indexselected).SubItems(1).Text
         gstrEnd = lstArea.Items(indexselected).SubItems(2).Text
@@ -127,7 +127,7 @@ Partial Public Class frmMain
         TabCnt.SelectedIndex = 0
 
         ' A selected grid row must exist here; SelectedRows(0) is read without a check.
-        Dim iSel As Integer = dgTestlist.SelectedRows(0).Index.ToString
+        Dim iSel As Integer = dgTestlist.SelectedRows(0).Index
         i = iSel + 1
 
         '以降のチェック
@@ -170,7 +170,7 @@ Partial Public Class frmMain
         'タブをリスト
         TabCnt.SelectedIndex = 0
 
-        Dim iSel As Integer = dgTestlist.SelectedRows(0).Index.ToString
+        Dim iSel As Integer = dgTestlist.SelectedRows(0).Index
         i = iSel - 1
 
         '以前のチェック
@@ -221,7 +221,7 @@ Partial Public Class frmMain
         Dim bFindFirst As Boolean = False                                   '最初の文字列を検索時を表すフラグ
         '② エリアリスト未選択
         If lstArea.SelectedItems.Count <= 0 Then Exit Sub
-        now_index = lstArea.SelectedIndices(0).ToString
+        now_index = lstArea.SelectedIndices(0)
         str = lstArea.Items(now_index).SubItems(1).Text                     '開始文字列取得
         eStr = lstArea.Items(now_index).SubItems(2).Text                    '終了文字列取得
 
@@ -293,7 +293,7 @@ Partial Public Class frmMain
             End If
 
             'ソースリストの選択行
-            iLine = CInt(.FocusedItem.Text.ToString) - 1
+            iLine = CInt(.FocusedItem.Text) - 1
             If iLine < 0 Then
                 Exit Sub
             End If

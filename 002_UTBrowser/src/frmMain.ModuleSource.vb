@@ -228,7 +228,7 @@ Partial Public Class frmMain
             If lstArea.SelectedItems.Count > 0 Then
                 ' The seek button is enabled only when the selected area row is not the first and
                 ' its second column is not empty.
-                If lstArea.Items(CInt(lstArea.SelectedIndices(0).ToString)).SubItems(1).Text <> "" And CInt(lstArea.SelectedIndices(0).ToString) > 0 Then
+                If lstArea.Items(lstArea.SelectedIndices(0)).SubItems(1).Text <> "" And lstArea.SelectedIndices(0) > 0 Then
                     btnAreaSeek.Enabled = True  ' <<前へ   ボタンON
                 End If
             End If
@@ -461,7 +461,7 @@ Partial Public Class frmMain
             End If
 
             If lstArea.SelectedItems.Count > 0 Then
-                If lstArea.Items(CInt(lstArea.SelectedIndices(0).ToString)).SubItems(1).Text <> "" And CInt(lstArea.SelectedIndices(0).ToString) > 0 Then
+                If lstArea.Items(lstArea.SelectedIndices(0)).SubItems(1).Text <> "" And lstArea.SelectedIndices(0) > 0 Then
                     btnAreaSeek.Enabled = True  ' <<前へ   ボタンON
                 End If
             End If

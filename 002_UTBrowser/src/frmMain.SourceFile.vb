@@ -496,8 +496,8 @@ Partial Public Class frmMain
             ' and its second column is not empty.
             If lstArea.SelectedItems.Count > 0 Then
                 '指定されていた場合
-                If lstArea.Items(CInt(lstArea.SelectedIndices(0).ToString)).SubItems(1).Text <> "" _
-                    And CInt(lstArea.SelectedIndices(0).ToString) > 0 Then
+                If lstArea.Items(lstArea.SelectedIndices(0)).SubItems(1).Text <> "" _
+                    And lstArea.SelectedIndices(0) > 0 Then
                     btnAreaSeek.Enabled = True '検索ボタン
                 End If
             End If

@@ -103,7 +103,7 @@ Partial Public Class frmMain
             ' The first checked area entry decides the range. Entry 0 always means whole-file
             ' output, as does an entry whose start in column 1 is empty. With nothing checked, the
             ' indexer throws and the Catch below reports it.
-            lngareaFind = CInt(lstArea.CheckedIndices(0).ToString)
+            lngareaFind = lstArea.CheckedIndices(0)
 
             If lngareaFind = 0 Then
                 lngPartAreaKbn = 0      ' 全件出力
