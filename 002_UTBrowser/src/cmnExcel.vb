@@ -144,7 +144,7 @@ Public Class cmnExcel
             xlApp.visible = True
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         Finally
             xlRange = Nothing
             xlSheet = Nothing
@@ -191,7 +191,7 @@ Public Class cmnExcel
             io_strData(4, 8) = "判定"
             io_strData(4, 9) = "確認者"
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -242,7 +242,7 @@ Public Class cmnExcel
             Next
 
         Catch ex As Exception
-            MsgBox("subMergeCells:" + ex.Message.ToString)
+            MsgBox("subMergeCells:" + ex.Message)
         Finally
             ' The parameter is ByVal, so this clears only the local reference. The caller's
             ' sheet reference is unaffected.
@@ -306,7 +306,7 @@ Public Class cmnExcel
             Next
 
         Catch ex As Exception
-            MsgBox("subSetLine:" + ex.Message.ToString)
+            MsgBox("subSetLine:" + ex.Message)
         Finally
             in_xlSheet = Nothing
         End Try
@@ -416,7 +416,7 @@ Public Class cmnExcel
             End With
 
         Catch ex As Exception
-            MsgBox("subSetFormat:" + ex.Message.ToString)
+            MsgBox("subSetFormat:" + ex.Message)
         Finally
             in_xlSheet = Nothing
         End Try
@@ -463,7 +463,7 @@ Public Class cmnExcel
             Next
 
         Catch ex As Exception
-            MsgBox("subSetProcTitle:" + ex.Message.ToString)
+            MsgBox("subSetProcTitle:" + ex.Message)
         Finally
             in_xlSheet = Nothing
         End Try
@@ -527,7 +527,7 @@ Public Class cmnExcel
             End Select
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         Finally
             in_objTargetObj = Nothing
         End Try

@@ -131,7 +131,7 @@ Public Class cmnExcel2
 			xlApp.ActiveWindow.Zoom = 75
 			xlApp.visible = True
 		Catch ex As Exception
-			MsgBox(ex.Message.ToString)
+			MsgBox(ex.Message)
 		Finally
 			' Only the references are dropped. The workbook is left open and visible for the user,
 			' and nothing is saved or closed here.
@@ -179,7 +179,7 @@ Public Class cmnExcel2
 			io_strData(4, 8) = "判定"
 			io_strData(4, 9) = "確認者"
 		Catch ex As Exception
-			MsgBox(ex.Message.ToString)
+			MsgBox(ex.Message)
 		End Try
 	End Sub
 	'==========================================================================
@@ -227,7 +227,7 @@ Public Class cmnExcel2
 				in_xlSheet.Range(in_xlSheet.Cells(5 + i, 5), in_xlSheet.Cells(5 + i, 6)).MergeCells = True
 			Next i
 		Catch ex As Exception
-			MsgBox("subMergeCells:" & ex.Message.ToString)
+			MsgBox("subMergeCells:" & ex.Message)
 		Finally
 			in_xlSheet = Nothing
 		End Try
@@ -289,7 +289,7 @@ Public Class cmnExcel2
 				subLineWrite(cRIGHT_NORMAL, in_xlSheet.Range(in_xlSheet.Cells(6, i), in_xlSheet.Cells(5 + in_intRowCnt, i)))
 			Next i
 		Catch ex As Exception
-			MsgBox("subSetLine:" & ex.Message.ToString)
+			MsgBox("subSetLine:" & ex.Message)
 		Finally
 			in_xlSheet = Nothing
 		End Try
@@ -390,7 +390,7 @@ Public Class cmnExcel2
 				.HorizontalAlignment = xlHAlignLeft
 			End With
 		Catch ex As Exception
-			MsgBox("subSetFormat:" & ex.Message.ToString)
+			MsgBox("subSetFormat:" & ex.Message)
 		Finally
 			in_xlSheet = Nothing
 		End Try
@@ -453,7 +453,7 @@ Public Class cmnExcel2
 			Next
 
 		Catch ex As Exception
-			MsgBox("subSetProcTitle:" & ex.Message.ToString)
+			MsgBox("subSetProcTitle:" & ex.Message)
 		Finally
 			in_xlSheet = Nothing
 		End Try
@@ -516,7 +516,7 @@ Public Class cmnExcel2
 					End With
 			End Select
 		Catch ex As Exception
-			MsgBox(ex.Message.ToString)
+			MsgBox(ex.Message)
 		Finally
 			in_objTargetObj = Nothing
 		End Try

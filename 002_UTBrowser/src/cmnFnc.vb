@@ -51,11 +51,11 @@ Class cmnFnc
             ssubchk = Split(" SUB , FUNCTION ", ",")
             sendsubchk = Split(" END SUB , END FUNCTION , EXIT SUB , EXIT FUNCTION ", ",")
             For i = 0 To ssubchk.Length - 1
-                If inSrc.ToString.LastIndexOf(ssubchk(i)) >= 0 Then
+                If inSrc.LastIndexOf(ssubchk(i)) >= 0 Then
                     ' " END SUB " and " EXIT SUB " contain " SUB ", so end and exit lines would
                     ' otherwise be read as a procedure start. They return False with an empty name.
                     For j As Integer = 0 To sendsubchk.Length - 1
-                        If inSrc.ToString.Contains(sendsubchk(j)) Then
+                        If inSrc.Contains(sendsubchk(j)) Then
                             return False
                         End If
                     Next
@@ -107,7 +107,7 @@ Class cmnFnc
             For i = 0 To sendsubchk.Length - 1
                 ' srcKeyChk is used so that an END SUB inside quoted text does not end the
                 ' procedure.
-                If srcKeyChk(inSrc.ToString, sendsubchk(i)) Then
+                If srcKeyChk(inSrc, sendsubchk(i)) Then
                     k = i
                     Exit For
                 End If
@@ -178,7 +178,7 @@ Class cmnFnc
             'コメント不要項目の場合、終了
             If Trim(FileData(wlngRowCnt).src).Length Then
                 For i As Integer = 0 To wsComLine.Length - 1
-                    If FileData(wlngRowCnt).src.ToString.StartsWith(wsComLine(i)) Then
+                    If FileData(wlngRowCnt).src.StartsWith(wsComLine(i)) Then
                         outGetCom = ""
                         outGetComFlg = clostcomflg
                         GetBfrComLine1 = False
@@ -201,7 +201,7 @@ Class cmnFnc
             Next
             If wStrItem.Length <> 0 And wsSrcComSts = True Then
                 For j As Integer = 0 To wsExtraction.Length - 1
-                    If wStrItem.ToString.StartsWith(wsExtraction(j).Trim) Then
+                    If wStrItem.StartsWith(wsExtraction(j).Trim) Then
                         outGetLine = wlngRowCnt
                         ' Strips the marker. Example: "'◇ Total" with marker "'◇" gives Mid from
                         ' 3, which is " Total" with its leading space kept.
@@ -276,7 +276,7 @@ Class cmnFnc
                 Next
                 If wStrItem.Length <> 0 And wsSrcComSts = True Then
                     For j As Integer = 0 To wsExtraction.Length - 1
-                        If wStrItem.ToString.StartsWith(wsExtraction(j).Trim) Then
+                        If wStrItem.StartsWith(wsExtraction(j).Trim) Then
                             outGetLine = wlngRowCnt
                             outGetCom = Mid(wStrItem, wsExtraction(j).Trim.Length + 1)
                             outGetComFlg = cgetcomflg
@@ -362,7 +362,7 @@ Class cmnFnc
                 Next
                 If wbOneline = True Then
                     For j As Integer = 0 To wsExtraction.Length - 1
-                        If wsRowData.ToString.StartsWith(wsExtraction(j).Trim) Then
+                        If wsRowData.StartsWith(wsExtraction(j).Trim) Then
                             outGetCom = Mid(wsRowData, wsExtraction(j).Trim.Length + 1)
                             outGetComFlg = cgetcomflg
                             GetComLine1 = True
@@ -446,7 +446,7 @@ Class cmnFnc
                 Next
                 If wbOneline = True Then
                     For j As Integer = 0 To wsExtraction.Length - 1
-                        If wsRowData.ToString.StartsWith(wsExtraction(j).Trim) Then
+                        If wsRowData.StartsWith(wsExtraction(j).Trim) Then
                             outGetCom = Mid(wsRowData, wsExtraction(j).Trim.Length + 1)
                             outGetComFlg = cgetcomflg
                             GetComLine2 = True

@@ -2049,7 +2049,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' The Catch only reports the message and closes the progress form. The handler detach
             ' and SuspendLayout done before a failure are left as they were when it happened.
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             chkPrc.Dispose()
         End Try
     End Sub

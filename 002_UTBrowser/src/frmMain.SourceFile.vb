@@ -513,7 +513,7 @@ Partial Public Class frmMain
             ' The list is released and the progress form closed, as on success.
             srclist.EndUpdate()
             If Not IsNothing(objForm) Then objForm.Dispose()
-            MsgBox(excp.Message.ToString)
+            MsgBox(excp.Message)
         End Try
 funcReturn:
         srcListShow = blnRet

@@ -202,7 +202,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Me.Cursor = Cursors.Default
 
         End Try
@@ -251,7 +251,7 @@ Partial Public Class frmMain
             TestData(intCnt).Areaflg = lngareaflg
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -557,7 +557,7 @@ Partial Public Class frmMain
             ' cursor showing.
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Me.Cursor = Cursors.Default
 
         End Try

@@ -261,7 +261,7 @@ Public Class frmOpt
                     ' Blank entries, such as those left by a trailing comma, are skipped. Every
                     ' other entry must start with a single quote after trimming, so for "'▲, □"
                     ' the second entry fails.
-                    If Trim(strCmtArray(i).ToString) <> "" And Not Trim(strCmtArray(i).ToString).StartsWith("'") Then
+                    If Trim(strCmtArray(i)) <> "" And Not Trim(strCmtArray(i)).StartsWith("'") Then
                         bolCmtChk = True
                     End If
                 Next
