@@ -1721,8 +1721,7 @@ Partial Public Class frmMain
             Next ii
 
             ii_wk = 0
-            Dim RowsCntInit As Integer = 0
-            RowsCnt = RowsCntInit
+            RowsCnt = 0
             KamTest_Title = ""
             KoBan_Label = 0
             iTotalCnt = 0
